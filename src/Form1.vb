@@ -287,7 +287,7 @@ Public Class Form1
 			' Afisare setari DocInfo
 			mobjNovaOptios.GetOptionString(NovaOptions.NOVAPDF_DOCINFO_SUBJECT, strTempValue)
 			Me.txtSubject.Text = strTempValue
-			mobjNovaOptios.GetOptionString2(NovaOptions.NOVAPDF_DOCINFO_TITLE, strTempValue)
+			mobjNovaOptios.GetOptionString(NovaOptions.NOVAPDF_DOCINFO_TITLE, strTempValue)
 			Me.txtTitle.Text = strTempValue
 		Catch ex As Exception
 			MessageBox.Show("Error retrieving profile """ + profileId + """ options:" + vbCrLf + ex.Message)
