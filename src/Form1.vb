@@ -14,11 +14,13 @@ Public Class Form1
        Const FULL_OPT_PROFILE As String = "Full Options Profile"
 
        ''' <summary>
-       ''' Holds the id returned by AddProfile; empty until AddSmallProfile succeeds.
+       ''' Holds the id returned by AddProfile; empty until AddSmallProfile succeeds, and again once
+       ''' Cancel deletes it.
        ''' </summary>
        Dim newSmallSizeProfileId As String = ""
        ''' <summary>
-       ''' Holds the id returned by AddProfile; empty until AddFullProfile succeeds.
+       ''' Holds the id returned by AddProfile; empty until AddFullProfile succeeds, and again once
+       ''' Cancel deletes it.
        ''' </summary>
        Dim newFullSizeProfileId As String = String.Empty
 
@@ -105,11 +107,12 @@ Public Class Form1
 	End Sub
 
 	''' <summary>
-	''' Removes both profiles created in Form1_Load, using the ids stored when they were added.
+	''' Removes both profiles created in Form1_Load, using the ids stored when they were added; an empty id
+	''' (never added, or already deleted by Cancel) is skipped.
 	''' </summary>
 	Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.FormClosing
-		mobjNovaOptios.DeleteProfile(newFullSizeProfileId)
-		mobjNovaOptios.DeleteProfile(newSmallSizeProfileId)
+		If newFullSizeProfileId <> "" Then mobjNovaOptios.DeleteProfile(newFullSizeProfileId)
+		If newSmallSizeProfileId <> "" Then mobjNovaOptios.DeleteProfile(newSmallSizeProfileId)
 	End Sub
 
 	Private Sub Form1_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
@@ -330,6 +333,8 @@ Public Class Form1
 	Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
            mobjNovaOptios.DeleteProfile(newSmallSizeProfileId)
 		mobjNovaOptios.DeleteProfile(newFullSizeProfileId)
+		newSmallSizeProfileId = ""
+		newFullSizeProfileId = ""
 		Me.Close()
        End Sub
 

@@ -64,7 +64,7 @@ Public Class NovaPdfOptions11Class
 	End Sub
 
 	Public Sub DeleteProfile(ByVal id As String)
-		profileIds.Remove(id)
+		If Not profileIds.Remove(id) Then Throw New COMException("The printer has no profile """ & id & """")
 		savedProfiles.Remove(id)
 		If activeProfileId = id Then activeProfileId = ""
 	End Sub
