@@ -71,6 +71,7 @@ Public Class Form1
 
 		' creeam procesul ce va printa fisierul
 		Dim process As New Process
+		Dim started As Boolean = False
 		' Only Win32Exception is caught here, and only the two codes above get a message; any
 		' other native error passes silently.
 		Try
@@ -78,7 +79,7 @@ Public Class Form1
 			process.StartInfo.Verb = "Print"
 			process.StartInfo.CreateNoWindow = True
 			process.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
-			process.Start()
+			started = process.Start()
 		Catch ex As Win32Exception
 			If (ex.NativeErrorCode = ERROR_FILE_NOT_FOUND) Then
 				Console.WriteLine(ex.Message + ". Check the path and filename")
@@ -87,9 +88,9 @@ Public Class Form1
 			End If
 		End Try
 
-		' Waits at most 10000 ms (10 seconds); after that the method continues whether or not
-		' the printing application has finished.
-		process.WaitForExit(10000)
+		' When a process was started, waits at most 10000 ms (10 seconds); after that the method
+		' continues whether or not the printing application has finished.
+		If started Then process.WaitForExit(10000)
 		' close asigura inchiderea handleur-ilor asociate procesului
 		process.Close()
 
