@@ -200,9 +200,11 @@ Public Class Form1
 			' Actualizare interfata cu profilul selectat
 			UpdateDialogFromProfile()
 		Catch ex As Exception
-			' Any failure during loading is only written to debug output; the form still opens
-			' with whatever was filled so far.
+			' A failure during loading leaves no usable profile selection, so it is shown and the
+			' form closes.
+			MessageBox.Show("Error loading the printer profiles:" + vbCrLf + ex.Message)
 			Debug.WriteLine(ex.Message)
+			Me.Close()
 		End Try
 	End Sub
 
