@@ -100,10 +100,8 @@ Public Class Form1
 	End Sub
 
 	Private Sub btnBrowse_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnBrowse.Click
-		Dim dlgResult As DialogResult
-
 		' Apelam dialogul pentru selectarea unui fisier
-		dlgResult = openFileDialog1.ShowDialog()
+		openFileDialog1.ShowDialog()
 		txtFileToConvert.Text = openFileDialog1.FileName
 	End Sub
 
