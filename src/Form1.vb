@@ -277,11 +277,11 @@ Public Class Form1
 			' Setari pentru diminuarea dimensiunii documentului PDF rezultat
 			mobjNovaOptios.GetOptionBool(NovaOptions.NOVAPDF_COMPRESS_TEXT_GRAPHICS, tempInt)
 			' Only the value 1 shows as checked; any other value shows as unchecked.
-			chkCompress.CheckState = CType(IIf(tempInt = 1, CheckState.Checked, CheckState.Unchecked), CheckState)
+			chkCompress.CheckState = IIf(tempInt = 1, CheckState.Checked, CheckState.Unchecked)
 			mobjNovaOptios.GetOptionBool(NovaOptions.NOVAPDF_URL_ANALIZE, tempInt)
-			chkDetectLinks.CheckState = CType(IIf(tempInt = 1, CheckState.Checked, CheckState.Unchecked), CheckState)
+			chkDetectLinks.CheckState = IIf(tempInt = 1, CheckState.Checked, CheckState.Unchecked)
 			mobjNovaOptios.GetOptionBool(NovaOptions.NOVAPDF_FONTS_EMBED_ALL_USED_FONTS, tempInt)
-			chkEmbedFonts.CheckState = CType(IIf(tempInt = 1, CheckState.Checked, CheckState.Unchecked), CheckState)
+			chkEmbedFonts.CheckState = IIf(tempInt = 1, CheckState.Checked, CheckState.Unchecked)
 
 			' Afisare setari pentru fisierul de iesire
 			Dim strTempValue As String = ""
